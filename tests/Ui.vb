@@ -1,0 +1,80 @@
+' Helpers for the tests: pumping the message loop until X shows a change, closing modal boxes,
+' and asking the X server itself (xwininfo, xprop) what it holds.
+Imports System.Text.RegularExpressions
+
+<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
+
+Module Ui
+    ''' <summary>Pumps messages until cond holds or ms pass; returns cond.</summary>
+    Function Pump(ByVal cond As Func(Of Boolean), Optional ByVal ms As Integer = 5000) As Boolean
+        Dim sw = Stopwatch.StartNew()
+        Do
+            Application.DoEvents()
+            If cond() Then Return True
+            Threading.Thread.Sleep(10)
+        Loop While sw.ElapsedMilliseconds < ms
+        Return cond()
+    End Function
+
+    ''' <summary>Runs action; each modal form it opens is answered (by default closed), and their
+    ''' captions returned.</summary>
+    Function Modal(ByVal action As Action, Optional ByVal answer As Action(Of Form) = Nothing) As List(Of String)
+        Dim captions As New List(Of String)
+        Dim t As New Timer With {.Interval = 100}
+        AddHandler t.Tick, Sub()
+                               For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
+                                   If f.Modal Then captions.Add(f.Text) : If answer Is Nothing Then f.Close() Else answer(f)
+                               Next
+                           End Sub
+        t.Start()
+        Try
+            action()
+        Finally
+            t.Dispose()
+        End Try
+        Return captions
+    End Function
+
+    ''' <summary>Runs an X client tool and returns what it printed.</summary>
+    Function Run(ByVal exe As String, ByVal args As String) As String
+        Dim p = Process.Start(New ProcessStartInfo(exe, args) With {.UseShellExecute = False, .RedirectStandardOutput = True})
+        Dim s = p.StandardOutput.ReadToEnd()
+        p.WaitForExit()
+        Return s
+    End Function
+
+    ''' <summary>A number that xwininfo prints for window h, such as "Absolute upper-left X".</summary>
+    Function Info(ByVal h As IntPtr, ByVal field As String) As String
+        Return Regex.Match(Run("xwininfo", "-id " & h.ToString), field & ":\s*(.*)").Groups(1).Value.Trim()
+    End Function
+
+    ''' <summary>The X window of a form that carries its title: the parent of its client window.</summary>
+    Function Outer(ByVal f As Control) As IntPtr
+        Return New IntPtr(Convert.ToInt64(Regex.Match(Run("xwininfo", "-children -id " & f.Handle.ToString), "Parent window id: 0x(\w+)").Groups(1).Value, 16))
+    End Function
+
+    ''' <summary>A shown form of the test's own, with a titled button as its child window.</summary>
+    Function TestForm(ByVal title As String) As Form
+        Dim f As New Form With {.Text = title}
+        f.Controls.Add(New Button With {.Text = "Btn" & title})
+        f.Show()
+        Pump(Function() Info(Outer(f), "Map State") = "IsViewable")
+        Return f
+    End Function
+
+    ''' <summary>WndMgr's main form, shown as the program shows it, with its first snapshot.</summary>
+    Function Main() As frmMain
+        Dim m As New frmMain()
+        m.Show()
+        Pump(Function() m.lblStat.Text.Contains("快照"))
+        Return m
+    End Function
+
+    Function Node(ByVal nodes As TreeNodeCollection, ByVal text As String) As TreeNode
+        Return nodes.Cast(Of TreeNode).FirstOrDefault(Function(n) n.Text = text)
+    End Function
+
+    Function Node(ByVal nodes As TreeNodeCollection, ByVal h As IntPtr) As TreeNode
+        Return nodes.Cast(Of TreeNode).FirstOrDefault(Function(n) CType(n.Tag, Wnd).Handle = h)
+    End Function
+End Module
