@@ -48,9 +48,19 @@ Module Ui
         Return Regex.Match(Run("xwininfo", "-id " & h.ToString), field & ":\s*(.*)").Groups(1).Value.Trim()
     End Function
 
-    ''' <summary>The X window of a form that carries its title: the parent of its client window.</summary>
+    ''' <summary>A window id that xwininfo prints after label.</summary>
+    Function XId(ByVal args As String, ByVal label As String) As IntPtr
+        Return New IntPtr(Convert.ToInt64(Regex.Match(Run("xwininfo", args), label & ": 0x(\w+)").Groups(1).Value, 16))
+    End Function
+
+    ''' <summary>The X window of a control that carries its title: the parent of its client window.</summary>
     Function Outer(ByVal f As Control) As IntPtr
-        Return New IntPtr(Convert.ToInt64(Regex.Match(Run("xwininfo", "-children -id " & f.Handle.ToString), "Parent window id: 0x(\w+)").Groups(1).Value, 16))
+        Return XId("-children -id " & f.Handle.ToString, "Parent window id")
+    End Function
+
+    ''' <summary>Where /proc says this process's executable is.</summary>
+    Function SelfExe() As String
+        Return Run("readlink", "/proc/" & Process.GetCurrentProcess().Id & "/exe").Trim()
     End Function
 
     ''' <summary>A shown form of the test's own, with a titled button as its child window.</summary>
@@ -69,6 +79,12 @@ Module Ui
         Pump(Function() m.lblStat.Text.Contains("快照"))
         Return m
     End Function
+
+    ''' <summary>Selects nd as a click does, even where Mono has selected it already.</summary>
+    Sub Pick(ByVal m As frmMain, ByVal nd As TreeNode)
+        m.TreeView.SelectedNode = Nothing
+        m.TreeView.SelectedNode = nd
+    End Sub
 
     Function Node(ByVal nodes As TreeNodeCollection, ByVal text As String) As TreeNode
         Return nodes.Cast(Of TreeNode).FirstOrDefault(Function(n) n.Text = text)
