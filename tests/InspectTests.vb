@@ -87,7 +87,7 @@ Public Class InspectTests
             Assert.Equal(SelfExe() & ChrW(0), w.ModuleFileName)
             Assert.True(w.HasChild)
             Assert.False(New Wnd(f.Controls(0).Handle).HasChild)
-            Assert.Equal(XId("-root", "Window id"), Wnd.GetDesk().Handle)
+            Assert.Equal(XId("-root", "Window id: "), Wnd.GetDesk().Handle)
         Finally
             f.Dispose()
         End Try

@@ -21,7 +21,7 @@ Public Class TreeTests
         Dim untitled = TestForm("")
         Dim hidden = TestForm("Hidden-" & Guid.NewGuid().ToString("N"))
         hidden.Hide()
-        Pump(Function() Info(Outer(hidden), "Map State") = "IsUnmapped")
+        Pump(Function() Info(Outer(hidden), "Map State") = "IsUnMapped")
         Dim m = Main()
         ' WndMgr's own window is hidden (as in the tray): its many untitled windows, each listed
         ' again under every ancestor, would take minutes to fill.

@@ -48,14 +48,29 @@ Module Ui
         Return Regex.Match(Run("xwininfo", "-id " & h.ToString), field & ":\s*(.*)").Groups(1).Value.Trim()
     End Function
 
-    ''' <summary>A window id that xwininfo prints after label.</summary>
+    ''' <summary>What xprop says of property name on window h.</summary>
+    Function Prop(ByVal h As IntPtr, ByVal name As String) As String
+        Return Run("xprop", "-id " & h.ToString & " " & name)
+    End Function
+
+    ''' <summary>The top-level window on top of the stack.</summary>
+    Function Topmost() As IntPtr
+        Return XId("-root -children", "\n\s+")
+    End Function
+
+    ''' <summary>Presses Enter in a box, as the program's KeyDown handlers see it.</summary>
+    Sub Enter(ByVal box As Control)
+        GetType(Control).GetMethod("OnKeyDown", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(box, {New KeyEventArgs(Keys.Enter)})
+    End Sub
+
+    ''' <summary>The first window id that xwininfo prints after the pattern label.</summary>
     Function XId(ByVal args As String, ByVal label As String) As IntPtr
-        Return New IntPtr(Convert.ToInt64(Regex.Match(Run("xwininfo", args), label & ": 0x(\w+)").Groups(1).Value, 16))
+        Return New IntPtr(Convert.ToInt64(Regex.Match(Run("xwininfo", args), label & "0x(\w+)").Groups(1).Value, 16))
     End Function
 
     ''' <summary>The X window of a control that carries its title: the parent of its client window.</summary>
     Function Outer(ByVal f As Control) As IntPtr
-        Return XId("-children -id " & f.Handle.ToString, "Parent window id")
+        Return XId("-children -id " & f.Handle.ToString, "Parent window id: ")
     End Function
 
     ''' <summary>Where /proc says this process's executable is.</summary>

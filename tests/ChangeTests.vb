@@ -1,0 +1,149 @@
+Public Class ChangeTests
+    Implements IDisposable
+
+    ReadOnly f As Form = TestForm("Change-" & Guid.NewGuid().ToString("N"))
+    ReadOnly m As frmMain = Main()
+    ReadOnly h As IntPtr = Outer(f)
+
+    Sub New()
+        Pick(m, Node(m.TreeView.Nodes, f.Text))
+    End Sub
+
+    Sub Dispose() Implements IDisposable.Dispose
+        m.Dispose() : f.Dispose()
+    End Sub
+
+    Function XY(ByVal w As IntPtr) As String
+        Return Info(w, "Absolute upper-left X") & "," & Info(w, "Absolute upper-left Y")
+    End Function
+
+    <Fact>
+    Sub TypingATitleRenamesTheWindowAndItsNode()
+        m.txtText.Text = "Renamed-" & f.Text
+        Assert.Contains("""Renamed-" & f.Text & """", Prop(h, "_NET_WM_NAME"))
+        Assert.Equal("Renamed-" & f.Text, m.TreeView.SelectedNode.Text)
+    End Sub
+
+    <Fact>
+    Sub AScreenPositionMovesTheWindowAndABadValueMovesNothing()
+        m.txtAbsX.Text = "37" : m.txtAbsY.Text = "41"
+        Enter(m.txtAbsY)
+        Assert.Equal("37,41", XY(h))
+        m.txtAbsX.Text = "-"
+        Assert.Equal({"值不可用"}, Modal(Sub() Enter(m.txtAbsX)))
+        Assert.Equal("37,41", XY(h))
+    End Sub
+
+    <Fact>
+    Sub ARelativePositionPlacesAChildInItsTopLevelWindow()
+        Dim c = Outer(f.Controls(0))
+        Pick(m, Node(m.TreeView.SelectedNode.Nodes, c))
+        m.txtRelX.Text = "13" : m.txtRelY.Text = "17"
+        Enter(m.txtRelX)
+        Dim o = XY(h).Split(","c)
+        Assert.Equal((CInt(o(0)) + 13) & "," & (CInt(o(1)) + 17), XY(c))
+        Assert.Equal(XY(c), m.txtAbsX.Text & "," & m.txtAbsY.Text)
+    End Sub
+
+    <Fact>
+    Sub ASizeResizesTheWindow()
+        m.txtWidth.Text = "321" : m.txtHeight.Text = "123"
+        Enter(m.txtWidth)
+        Assert.Equal("321x123", Info(h, "Width") & "x" & Info(h, "Height"))
+    End Sub
+
+    <Fact>
+    Sub OpacityFollowsTheSliderAndTheBoxIsClamped()
+        m.TrackBar1.Value = 40
+        Assert.Contains("= " & 153UI * &H1010101UI, Prop(h, "_NET_WM_WINDOW_OPACITY"))
+        Assert.Equal(40, New Wnd(h).Opacity)
+        m.txtOpacity.Text = "250"
+        Enter(m.txtOpacity)
+        Assert.Equal("100", m.txtOpacity.Text)
+        Assert.Contains("= 0", Prop(h, "_NET_WM_WINDOW_OPACITY"))
+    End Sub
+
+    <Fact>
+    Sub OnTopMarksTheWindowAboveAndRaisesIt()
+        Dim other = TestForm("Other-" & f.Text)
+        Try
+            Assert.NotEqual(h, Topmost())
+            m.btnTop.PerformClick()
+            Assert.Contains("_NET_WM_STATE_ABOVE", Prop(h, "_NET_WM_STATE"))
+            Assert.Equal(h, Topmost())
+            m.btnNoTop.PerformClick()
+            Assert.DoesNotContain("_NET_WM_STATE_ABOVE", Prop(h, "_NET_WM_STATE"))
+        Finally
+            other.Dispose()
+        End Try
+    End Sub
+
+    <Fact>
+    Sub CloseEndsTheWindowAndItsSubtree()
+        Dim count = m.TreeView.Nodes.Count
+        m.btnClose.PerformClick()
+        Assert.True(Pump(Function() f.IsDisposed AndAlso Info(h, "Map State") = ""))
+        Assert.Null(Node(m.TreeView.Nodes, h))
+        Assert.EndsWith(count - 1 & "个顶级窗口", m.lblStat.Text)
+    End Sub
+
+    <Fact>
+    Sub DisplayStateMaximizesMinimizesAndRestores()
+        Dim before = XY(h) & " " & Info(h, "Width") & "x" & Info(h, "Height")
+        Dim root = XId("-root", "Window id: ")
+        m.combStatus.SelectedIndex = 1
+        Assert.Equal("0,0 " & Info(root, "Width") & "x" & Info(root, "Height"), XY(h) & " " & Info(h, "Width") & "x" & Info(h, "Height"))
+        Assert.Equal(Info(root, "Width"), m.txtWidth.Text)
+        m.combStatus.SelectedIndex = 0
+        Assert.Equal(before, XY(h) & " " & Info(h, "Width") & "x" & Info(h, "Height"))
+        m.combStatus.SelectedIndex = 2
+        Assert.Contains("Iconic", Prop(h, "WM_STATE"))
+        Assert.Equal("IsUnMapped", Info(h, "Map State"))
+        Assert.Equal(Wnd.enumDisplayStatus.Minimum, New Wnd(h).DisplayStatus)
+        m.combStatus.SelectedIndex = 0
+        Assert.Equal("IsViewable", Info(h, "Map State"))
+    End Sub
+
+    <Fact>
+    Sub VisibilityUnmapsAndMapsTheWindow()
+        m.combVisible.SelectedIndex = 1
+        Assert.Equal("IsUnMapped", Info(h, "Map State"))
+        m.combVisible.SelectedIndex = 0
+        Assert.Equal("IsViewable", Info(h, "Map State"))
+    End Sub
+
+    <Fact>
+    Sub EnabledIsReadBack()
+        m.combEnable.SelectedIndex = 1
+        Assert.False(New Wnd(h).Enable)
+        m.combEnable.SelectedIndex = 0
+        Assert.True(New Wnd(h).Enable)
+    End Sub
+
+    <Fact>
+    Sub WndMgrsOwnOpacityAndOnTop()
+        m.TrackBar2.Value = 30
+        Assert.Equal(30, New Wnd(m.Handle).Opacity)
+        Assert.Equal("30", m.txtStat.Text)
+        m.txtStat.Text = ""
+        Enter(m.txtStat)
+        Assert.Equal(0, m.TrackBar2.Value)
+        Assert.Contains("= " & UInteger.MaxValue, Prop(m.Handle, "_NET_WM_WINDOW_OPACITY"))
+        m.chekTopmost.Checked = True
+        Assert.True(m.TopMost)
+    End Sub
+
+    <Fact>
+    Sub WndSetsAParentAndBringsAWindowToTop()
+        Dim other = TestForm("Other-" & f.Text)
+        Try
+            Dim c = Outer(other.Controls(0))
+            Dim w As New Wnd(c) With {.Parent = New Wnd(h)}
+            Assert.Equal(h, XId("-children -id " & c.ToString, "Parent window id: "))
+            Call New Wnd(h).BringToTop()
+            Assert.Equal(h, Topmost())
+        Finally
+            other.Dispose()
+        End Try
+    End Sub
+End Class
