@@ -549,6 +549,14 @@ static void *hotkey_thread(void *unused)
     return NULL;
 }
 
+static void release(int i)
+{
+    int j;
+    for (j = 0; j < 4; j++) XUngrabKey(hkdpy, hotkeys[i].key, hotkeys[i].mods | locks[j], DefaultRootWindow(hkdpy));
+    XSync(hkdpy, False);
+    hotkeys[i] = hotkeys[--nhotkeys];
+}
+
 BOOL RegisterHotKey(HWND h, int id, unsigned int mod, unsigned int vk)
 {
     KeySym ks = vk_keysym(vk); KeyCode key; unsigned int mods = x_mods(mod); int i; BOOL ok = 0;
@@ -557,6 +565,8 @@ BOOL RegisterHotKey(HWND h, int id, unsigned int mod, unsigned int vk)
     if (!hkdpy && (hkdpy = XOpenDisplay(NULL)))
         pthread_create(&t, NULL, hotkey_thread, NULL);
     key = ks == NoSymbol || !hkdpy ? 0 : XKeysymToKeycode(hkdpy, ks);
+    for (i = 0; i < nhotkeys; i++)                      /* a destroyed window's keys are free */
+        if (!IsWindow(hotkeys[i].h)) release(i--);
     for (i = 0; i < nhotkeys; i++)
         if ((hotkeys[i].h == h && hotkeys[i].id == id) || (hotkeys[i].key == key && hotkeys[i].mods == mods)) key = 0;
     if (key && nhotkeys < 256) {
@@ -564,14 +574,10 @@ BOOL RegisterHotKey(HWND h, int id, unsigned int mod, unsigned int vk)
         for (i = 0; i < 4; i++)
             XGrabKey(hkdpy, key, mods | locks[i], DefaultRootWindow(hkdpy), False, GrabModeAsync, GrabModeAsync);
         XSync(hkdpy, False);
-        if (hkfailed) {                                 /* taken by another client */
-            for (i = 0; i < 4; i++) XUngrabKey(hkdpy, key, mods | locks[i], DefaultRootWindow(hkdpy));
-            XSync(hkdpy, False);
-        } else {
-            HOTKEY k = { h, id, mod, mods, key, vk };
-            hotkeys[nhotkeys++] = k;
-            ok = 1;
-        }
+        HOTKEY k = { h, id, mod, mods, key, vk };
+        hotkeys[nhotkeys++] = k;
+        if (hkfailed) release(nhotkeys - 1);            /* taken by another client */
+        ok = !hkfailed;
     }
     pthread_mutex_unlock(&hklock);
     return ok;
@@ -579,13 +585,11 @@ BOOL RegisterHotKey(HWND h, int id, unsigned int mod, unsigned int vk)
 
 BOOL UnregisterHotKey(HWND h, int id)
 {
-    int i, j; BOOL ok = 0;
+    int i; BOOL ok = 0;
     pthread_mutex_lock(&hklock);
     for (i = 0; i < nhotkeys; i++) {
         if (hotkeys[i].h != h || hotkeys[i].id != id) continue;
-        for (j = 0; j < 4; j++) XUngrabKey(hkdpy, hotkeys[i].key, hotkeys[i].mods | locks[j], DefaultRootWindow(hkdpy));
-        XSync(hkdpy, False);
-        hotkeys[i--] = hotkeys[--nhotkeys];
+        release(i--);
         ok = 1;
     }
     pthread_mutex_unlock(&hklock);

@@ -65,7 +65,8 @@ Module Ui
 
     ''' <summary>The first window id that xwininfo prints after the pattern label.</summary>
     Function XId(ByVal args As String, ByVal label As String) As IntPtr
-        Return New IntPtr(Convert.ToInt64(Regex.Match(Run("xwininfo", args), label & "0x(\w+)").Groups(1).Value, 16))
+        Dim m = Regex.Match(Run("xwininfo", args), label & "0x(\w+)")
+        Return If(m.Success, New IntPtr(Convert.ToInt64(m.Groups(1).Value, 16)), IntPtr.Zero)
     End Function
 
     ''' <summary>The X window of a control that carries its title: the parent of its client window.</summary>
@@ -90,10 +91,31 @@ Module Ui
     ''' <summary>WndMgr's main form, shown as the program shows it, with its first snapshot.</summary>
     Function Main() As frmMain
         Dim m As New frmMain()
+        ' Mono's NotifyIcon(IContainer) does not join the container, so the form's Dispose leaves
+        ' its tray icon to a finalizer, which hangs the X connection at unload.
+        AddHandler m.Disposed, Sub() m.NotifyIcon1.Dispose()
         m.Show()
         Pump(Function() m.lblStat.Text.Contains("快照"))
         Return m
     End Function
+
+    ''' <summary>Starts trayer, which holds Mono's tray icons, unless a tray runs.</summary>
+    Sub Tray()
+        If Not Run("xwininfo", "-root -children").Contains("(""panel"" ""trayer"")") Then
+            Process.Start("trayer", "--edge top --align right --widthtype pixel --width 200")
+            Pump(Function() Run("xwininfo", "-root -children").Contains("(""panel"" ""trayer"")"))
+        End If
+    End Sub
+
+    ''' <summary>Double-clicks a tray icon on the X server: Mono's window for it, which the tray
+    ''' holds.</summary>
+    Sub DoubleClick(ByVal icon As NotifyIcon)
+        Dim f = GetType(NotifyIcon).GetField("window", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(icon)
+        Dim hwnd = GetType(Form).Assembly.GetType("System.Windows.Forms.Hwnd").GetMethod("ObjectFromHandle").Invoke(Nothing, {CType(f, Form).Handle})
+        Dim w = CType(hwnd.GetType().GetProperty("WholeWindow").GetValue(hwnd), IntPtr)
+        Assert.True(Pump(Function() Info(w, "Map State") = "IsViewable"))
+        Run("xdotool", "mousemove --window " & w.ToString & " 5 5 click --repeat 2 --delay 80 1")
+    End Sub
 
     ''' <summary>Selects nd as a click does, even where Mono has selected it already.</summary>
     Sub Pick(ByVal m As frmMain, ByVal nd As TreeNode)
