@@ -27,10 +27,10 @@ Public Class ChangeTests
     <Fact>
     Sub AScreenPositionMovesTheWindowAndABadValueMovesNothing()
         m.txtAbsX.Text = "37" : m.txtAbsY.Text = "41"
-        Enter(m.txtAbsY)
+        KeyDown(m.txtAbsY)
         Assert.Equal("37,41", XY(h))
         m.txtAbsX.Text = "-"
-        Assert.Equal({"值不可用"}, Modal(Sub() Enter(m.txtAbsX)))
+        Assert.Equal({"值不可用"}, Modal(Sub() KeyDown(m.txtAbsX)))
         Assert.Equal("37,41", XY(h))
     End Sub
 
@@ -39,7 +39,7 @@ Public Class ChangeTests
         Dim c = Outer(f.Controls(0))
         Pick(m, Node(m.TreeView.SelectedNode.Nodes, c))
         m.txtRelX.Text = "13" : m.txtRelY.Text = "17"
-        Enter(m.txtRelX)
+        KeyDown(m.txtRelX)
         Dim o = XY(h).Split(","c)
         Assert.Equal((CInt(o(0)) + 13) & "," & (CInt(o(1)) + 17), XY(c))
         Assert.Equal(XY(c), m.txtAbsX.Text & "," & m.txtAbsY.Text)
@@ -48,7 +48,7 @@ Public Class ChangeTests
     <Fact>
     Sub ASizeResizesTheWindow()
         m.txtWidth.Text = "321" : m.txtHeight.Text = "123"
-        Enter(m.txtWidth)
+        KeyDown(m.txtWidth)
         Assert.Equal("321x123", Info(h, "Width") & "x" & Info(h, "Height"))
     End Sub
 
@@ -58,7 +58,7 @@ Public Class ChangeTests
         Assert.Contains("= " & 153UI * &H1010101UI, Prop(h, "_NET_WM_WINDOW_OPACITY"))
         Assert.Equal(40, New Wnd(h).Opacity)
         m.txtOpacity.Text = "250"
-        Enter(m.txtOpacity)
+        KeyDown(m.txtOpacity)
         Assert.Equal("100", m.txtOpacity.Text)
         Assert.Contains("= 0", Prop(h, "_NET_WM_WINDOW_OPACITY"))
     End Sub
@@ -126,7 +126,7 @@ Public Class ChangeTests
         Assert.Equal(30, New Wnd(m.Handle).Opacity)
         Assert.Equal("30", m.txtStat.Text)
         m.txtStat.Text = ""
-        Enter(m.txtStat)
+        KeyDown(m.txtStat)
         Assert.Equal(0, m.TrackBar2.Value)
         Assert.Contains("= " & UInteger.MaxValue, Prop(m.Handle, "_NET_WM_WINDOW_OPACITY"))
         m.chekTopmost.Checked = True

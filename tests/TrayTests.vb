@@ -24,7 +24,7 @@ Public Class TrayTests
     ''' <summary>Types key in 老板键 for the window w.</summary>
     Sub BossKey(ByVal w As IntPtr, ByVal key As Keys)
         Pick(m, Node(m.TreeView.Nodes, w))
-        GetType(Control).GetMethod("OnKeyDown", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(m.txtKey, {New KeyEventArgs(key)})
+        KeyDown(m.txtKey, key)
     End Sub
 
     Function Press(ByVal key As String, ByVal state As String) As Boolean

@@ -58,9 +58,10 @@ Module Ui
         Return XId("-root -children", "\n\s+")
     End Function
 
-    ''' <summary>Presses Enter in a box, as the program's KeyDown handlers see it.</summary>
-    Sub Enter(ByVal box As Control)
-        GetType(Control).GetMethod("OnKeyDown", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(box, {New KeyEventArgs(Keys.Enter)})
+    ''' <summary>Presses a key (Enter unless named) in a box, as the program's KeyDown handlers
+    ''' see it.</summary>
+    Sub KeyDown(ByVal box As Control, Optional ByVal key As Keys = Keys.Enter)
+        GetType(Control).GetMethod("OnKeyDown", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(box, {New KeyEventArgs(key)})
     End Sub
 
     ''' <summary>The first window id that xwininfo prints after the pattern label.</summary>
