@@ -166,13 +166,14 @@ BOOL IsWindow(HWND h)
     return attrs(h, &wa);
 }
 
+/* Returns 0 once cb has said stop; a window gone meanwhile has no children to list. */
 static BOOL enum_kids(HWND h, ENUMPROC cb, void *p, BOOL deep)
 {
     Window root, parent, *kids = NULL; unsigned int n, i; BOOL go = 1;
-    if (!XQueryTree(D(), h, &root, &parent, &kids, &n) || failed) return 0;
+    if (!XQueryTree(D(), h, &root, &parent, &kids, &n) || failed) return 1;
     for (i = 0; i < n && go; i++) {
         go = cb(kids[i], p);
-        if (go && deep) go = enum_kids(kids[i], cb, p, 1) || !failed;
+        if (go && deep) go = enum_kids(kids[i], cb, p, 1);
     }
     if (kids) XFree(kids);
     return go;
@@ -180,9 +181,7 @@ static BOOL enum_kids(HWND h, ENUMPROC cb, void *p, BOOL deep)
 
 BOOL EnumChildWindows(HWND h, ENUMPROC cb, void *p)
 {
-    if (!h) return enum_kids(GetDesktopWindow(), cb, p, 0);
-    enum_kids(h, cb, p, 1);
-    return 1;
+    return enum_kids(h ? h : GetDesktopWindow(), cb, p, h != 0);
 }
 
 int GetWindowTextLength(HWND h)
