@@ -49,7 +49,7 @@ Public Class ChangeTests
     Sub ASizeResizesTheWindow()
         m.txtWidth.Text = "321" : m.txtHeight.Text = "123"
         KeyDown(m.txtWidth)
-        Assert.Equal("321x123", Info(h, "Width") & "x" & Info(h, "Height"))
+        Assert.Equal("321x123", Dims(h))
     End Sub
 
     <Fact>
@@ -89,13 +89,13 @@ Public Class ChangeTests
 
     <Fact>
     Sub DisplayStateMaximizesMinimizesAndRestores()
-        Dim before = XY(h) & " " & Info(h, "Width") & "x" & Info(h, "Height")
+        Dim before = XY(h) & " " & Dims(h)
         Dim root = XId("-root", "Window id: ")
         m.combStatus.SelectedIndex = 1
-        Assert.Equal("0,0 " & Info(root, "Width") & "x" & Info(root, "Height"), XY(h) & " " & Info(h, "Width") & "x" & Info(h, "Height"))
+        Assert.Equal("0,0 " & Dims(root), XY(h) & " " & Dims(h))
         Assert.Equal(Info(root, "Width"), m.txtWidth.Text)
         m.combStatus.SelectedIndex = 0
-        Assert.Equal(before, XY(h) & " " & Info(h, "Width") & "x" & Info(h, "Height"))
+        Assert.Equal(before, XY(h) & " " & Dims(h))
         m.combStatus.SelectedIndex = 2
         Assert.Contains("Iconic", Prop(h, "WM_STATE"))
         Assert.Equal("IsUnMapped", Info(h, "Map State"))

@@ -16,7 +16,7 @@ Public Class InspectTests
             Assert.Equal(Info(h, "Absolute upper-left X"), m.txtAbsX.Text)
             Assert.Equal(Info(h, "Absolute upper-left Y"), m.txtAbsY.Text)
             Assert.Equal(m.txtAbsX.Text & "," & m.txtAbsY.Text, m.txtRelX.Text & "," & m.txtRelY.Text)
-            Assert.Equal(Info(h, "Width") & "x" & Info(h, "Height"), m.txtWidth.Text & "x" & m.txtHeight.Text)
+            Assert.Equal(Dims(h), m.txtWidth.Text & "x" & m.txtHeight.Text)
             Assert.Equal("0", m.txtOpacity.Text)
             Assert.Equal({"正常", "可见", "启用", ""}, {m.combStatus.Text, m.combVisible.Text, m.combEnable.Text, m.txtKey.Text})
             Assert.True(m.panelBossk.Enabled AndAlso m.Panel1.Enabled)

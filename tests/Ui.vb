@@ -48,6 +48,11 @@ Module Ui
         Return Regex.Match(Run("xwininfo", "-id " & h.ToString), field & ":\s*(.*)").Groups(1).Value.Trim()
     End Function
 
+    ''' <summary>Window h's size as xwininfo prints it, "WidthxHeight".</summary>
+    Function Dims(ByVal h As IntPtr) As String
+        Return Info(h, "Width") & "x" & Info(h, "Height")
+    End Function
+
     ''' <summary>What xprop says of property name on window h.</summary>
     Function Prop(ByVal h As IntPtr, ByVal name As String) As String
         Return Run("xprop", "-id " & h.ToString & " " & name)
