@@ -260,11 +260,11 @@ BOOL IsIconic(HWND h)
     return attrs(h, &wa) && wm_state(h) == IconicState && wa.map_state == IsUnmapped;
 }
 
-/* The window fills its parent (the root for a top-level window). */
+/* The window, border included, fills its parent (the root for a top-level window). */
 static BOOL fills_parent(HWND h, XWindowAttributes *wa)
 {
-    XWindowAttributes pa;
-    return attrs(parent_of(h), &pa) && wa->x == 0 && wa->y == 0 && wa->width == pa.width && wa->height == pa.height;
+    XWindowAttributes pa; int b = 2 * wa->border_width;
+    return attrs(parent_of(h), &pa) && wa->x == 0 && wa->y == 0 && wa->width + b == pa.width && wa->height + b == pa.height;
 }
 
 BOOL IsZoomed(HWND h)
@@ -299,7 +299,8 @@ BOOL ShowWindow(HWND h, int cmd)
             g[0] = wa.x; g[1] = wa.y; g[2] = wa.width; g[3] = wa.height;
             XChangeProperty(dpy, h, A("_WIN32_RESTORE_RECT"), XA_CARDINAL, 32, PropModeReplace, (unsigned char *)g, 4);
         }
-        if (attrs(parent_of(h), &pa)) XMoveResizeWindow(dpy, h, 0, 0, pa.width, pa.height);
+        if (attrs(parent_of(h), &pa))
+            XMoveResizeWindow(dpy, h, 0, 0, pa.width - 2 * wa.border_width, pa.height - 2 * wa.border_width);
         change_state(h, "_NET_WM_STATE_MAXIMIZED_VERT", 1);
         change_state(h, "_NET_WM_STATE_MAXIMIZED_HORZ", 1);
         set_wm_state(h, NormalState);
@@ -364,11 +365,13 @@ BOOL GetClientRect(HWND h, RECT *r)
     return 1;
 }
 
+/* Sizes come outer, as GetWindowRect gives them; X's size lies inside the border. */
 BOOL MoveWindow(HWND h, int x, int y, int w, int hgt, BOOL repaint)
 {
+    XWindowAttributes wa;
     (void)repaint;
-    D();
-    XMoveResizeWindow(dpy, h, x, y, w, hgt);
+    if (!attrs(h, &wa)) return 0;
+    XMoveResizeWindow(dpy, h, x, y, w - 2 * wa.border_width, hgt - 2 * wa.border_width);
     return done();
 }
 
@@ -405,7 +408,7 @@ int GetWindowLong(HWND h, int index)
     long v = 0;
     if (index != -20 || !IsWindow(h)) return 0;
     if (get_card(h, "_WIN32_EXSTYLE", &v)) return (int)v;
-    if (get_card(h, "_NET_WM_WINDOW_OPACITY", &v)) v = 0x100 | 0x80000;
+    if (get_card(top_level(h), "_NET_WM_WINDOW_OPACITY", &v)) v = 0x100 | 0x80000;
     else v = 0x100;
     if (has_state(h, "_NET_WM_STATE_ABOVE")) v |= 0x8;
     return (int)v;
@@ -424,7 +427,7 @@ BOOL GetLayeredWindowAttributes(HWND h, unsigned int *color, unsigned char *alph
     long v;
     if (!(GetWindowLong(h, -20) & 0x80000)) return 0;
     if (color) *color = 0;
-    if (alpha) *alpha = get_card(h, "_NET_WM_WINDOW_OPACITY", &v) ? (unsigned char)(((unsigned long)v & 0xFFFFFFFF) >> 24) : 255;
+    if (alpha) *alpha = get_card(top_level(h), "_NET_WM_WINDOW_OPACITY", &v) ? (unsigned char)(((unsigned long)v & 0xFFFFFFFF) >> 24) : 255;
     if (flag) *flag = 2;
     return 1;
 }
@@ -433,14 +436,16 @@ BOOL SetLayeredWindowAttributes(HWND h, unsigned int color, unsigned short alpha
 {
     (void)color;
     if (!(GetWindowLong(h, -20) & 0x80000)) return 0;
-    if (flag & 2) set_card(h, "_NET_WM_WINDOW_OPACITY", (long)((alpha & 0xFF) * 0x01010101UL));
+    if (flag & 2) set_card(top_level(h), "_NET_WM_WINDOW_OPACITY", (long)((alpha & 0xFF) * 0x01010101UL));
     return done();
 }
 
 BOOL SetWindowPos(HWND h, HWND after, int x, int y, int w, int hgt, unsigned int flags)
 {
-    XWindowChanges c = { x, y, w, hgt, 0, 0, 0 }; unsigned int mask = 0;
-    if (!IsWindow(h)) return 0;
+    XWindowAttributes wa; XWindowChanges c = { x, y, w, hgt, 0, 0, 0 }; unsigned int mask = 0;
+    if (!attrs(h, &wa)) return 0;
+    c.width -= 2 * wa.border_width;
+    c.height -= 2 * wa.border_width;
     if (!(flags & 1)) mask |= CWWidth | CWHeight;
     if (!(flags & 2)) mask |= CWX | CWY;
     if (mask) XConfigureWindow(dpy, h, mask, &c);

@@ -4,6 +4,7 @@ Public Class ChangeTests
     ReadOnly f As Form = TestForm("Change-" & Guid.NewGuid().ToString("N"))
     ReadOnly m As frmMain = Main()
     ReadOnly h As IntPtr = Outer(f)
+    Dim xmessage As Process
 
     Sub New()
         Pick(m, Node(m.TreeView.Nodes, f.Text))
@@ -11,7 +12,16 @@ Public Class ChangeTests
 
     Sub Dispose() Implements IDisposable.Dispose
         m.Dispose() : f.Dispose()
+        If xmessage IsNot Nothing Then xmessage.Kill()
     End Sub
+
+    ''' <summary>A window with an X border of 5, shown in a fresh snapshot.</summary>
+    Function Bordered() As IntPtr
+        xmessage = Process.Start("xmessage", "-bw 5 -title Bordered-" & f.Text & " text")
+        Pump(Function() XId("-name Bordered-" & f.Text, "Window id: ") <> IntPtr.Zero)
+        m.conmRefresh.PerformClick()
+        Return XId("-name Bordered-" & f.Text, "Window id: ")
+    End Function
 
     Function XY(ByVal w As IntPtr) As String
         Return Info(w, "Absolute upper-left X") & "," & Info(w, "Absolute upper-left Y")
@@ -26,12 +36,17 @@ Public Class ChangeTests
 
     <Fact>
     Sub AScreenPositionMovesTheWindowAndABadValueMovesNothing()
-        m.txtAbsX.Text = "37" : m.txtAbsY.Text = "41"
-        KeyDown(m.txtAbsY)
-        Assert.Equal("37,41", XY(h))
-        m.txtAbsX.Text = "-"
-        Assert.Equal({"值不可用"}, Modal(Sub() KeyDown(m.txtAbsX)))
-        Assert.Equal("37,41", XY(h))
+        For Each w In {h, Bordered()}
+            Pick(m, Node(m.TreeView.Nodes, w))
+            Dim size = Dims(w)
+            m.txtAbsX.Text = "37" : m.txtAbsY.Text = "41"
+            KeyDown(m.txtAbsY)
+            Assert.Equal("37,41", XY(w))
+            Assert.Equal(size, Dims(w))
+            m.txtAbsX.Text = "-"
+            Assert.Equal({"值不可用"}, Modal(Sub() KeyDown(m.txtAbsX)))
+            Assert.Equal("37,41", XY(w))
+        Next
     End Sub
 
     <Fact>
@@ -47,8 +62,13 @@ Public Class ChangeTests
 
     <Fact>
     Sub ASizeResizesTheWindow()
-        m.txtWidth.Text = "321" : m.txtHeight.Text = "123"
-        KeyDown(m.txtWidth)
+        For Each w In {h, Bordered()}
+            Pick(m, Node(m.TreeView.Nodes, w))
+            m.txtWidth.Text = "321" : m.txtHeight.Text = "123"
+            KeyDown(m.txtWidth)
+            Pick(m, Node(m.TreeView.Nodes, w))
+            Assert.Equal("321x123", m.txtWidth.Text & "x" & m.txtHeight.Text)
+        Next
         Assert.Equal("321x123", Dims(h))
     End Sub
 
@@ -128,7 +148,7 @@ Public Class ChangeTests
         m.txtStat.Text = ""
         KeyDown(m.txtStat)
         Assert.Equal(0, m.TrackBar2.Value)
-        Assert.Contains("= " & UInteger.MaxValue, Prop(m.Handle, "_NET_WM_WINDOW_OPACITY"))
+        Assert.Contains("= " & UInteger.MaxValue, Prop(Outer(m), "_NET_WM_WINDOW_OPACITY"))
         m.chekTopmost.Checked = True
         Assert.True(m.TopMost)
     End Sub
