@@ -214,14 +214,15 @@ Public Class Wnd
 
     Public ReadOnly Property ClassName() As String
         Get
-            ' The buffer is pre-filled with 256 spaces; Trim removes the unused padding.
+            ' The buffer is pre-filled with 256 spaces; the name comes back followed by its null
+            ' terminator and the unused padding, and Trim removes both.
             Dim cn As String = Space(256)
 
             If RealGetWindowClass(Handle, cn, 256) = 0 Then
                 Throw New Exception("获取类名失败。")
             End If
 
-            Return cn.Trim
+            Return cn.Trim(" "c, ControlChars.NullChar)
         End Get
     End Property
 
@@ -233,7 +234,7 @@ Public Class Wnd
             ' empty string.
             GetWindowModuleFileName(Handle, fn, 256)
 
-            Return fn.Trim
+            Return fn.Trim(" "c, ControlChars.NullChar)
         End Get
     End Property
 
@@ -292,7 +293,7 @@ Public Class Wnd
                     End If
                 Case enumDisplayStatus.Normal
                     If Me.DisplayStatus <> enumDisplayStatus.Normal Then
-                        ShowWindow(Handle, 10)
+                        ShowWindow(Handle, 9)
                     End If
             End Select
         End Set
@@ -501,7 +502,8 @@ Public Class Wnd
                 If m.GetPropertyValue("ProcessId").ToString <> Process.Id.ToString Then
                     Continue For
                 Else
-                    Return m.GetPropertyValue("ExecutablePath").ToString
+                    ' WMI gives no path (Nothing) for a process it may not read; that reads as empty.
+                    Return Convert.ToString(m.GetPropertyValue("ExecutablePath"))
                 End If
             Next
 

@@ -197,8 +197,15 @@ Public Class frmMain
         txtText.Text = W.Text
         lblHandle.Text = W.Handle.ToString
         lblClassName.Text = W.ClassName
-        lblProcess.Text = W.Process.ProcessName
-        linkFile.Text = W.ExeFile
+        ' A process that cannot be read, such as a protected one, leaves these two fields empty;
+        ' the fields below are filled all the same.
+        lblProcess.Text = String.Empty
+        linkFile.Text = String.Empty
+        Try
+            lblProcess.Text = W.Process.ProcessName
+            linkFile.Text = W.ExeFile
+        Catch ex As Exception
+        End Try
         txtAbsX.Text = W.AbsLocation.X.ToString
         txtAbsY.Text = W.AbsLocation.Y.ToString
         txtRelX.Text = W.RelLocation.X.ToString
@@ -564,9 +571,9 @@ Public Class frmMain
         Try
             W.Close()
 
-            ' The whole top-level subtree is removed, because the closed window's descendants no
-            ' longer exist either.
-            rootNode(TreeView.SelectedNode).Remove()
+            ' The closed window's node is removed with its subtree, because its descendants no
+            ' longer exist either. Its parent and siblings stay.
+            TreeView.SelectedNode.Remove()
 
             lblStat.Text = Date.Now.ToLocalTime.ToString & Space(2) & "快照" & Space(5) & TreeView.Nodes.Count.ToString & "个顶级窗口"
         Catch ex As Exception
@@ -651,7 +658,11 @@ Public Class frmMain
     '退出程序
     Private Sub conmExit_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles conmExit.Click
         ' End stops the process without raising FormClosing, so the tray icon has to be removed
-        ' here or it stays behind.
+        ' here or it stays behind. Windows hidden to the tray are first brought back, as a double
+        ' click on each icon would, or nothing could show them again.
+        For Each _notify As NotifyIcon In Wnd_Notify.Values.ToList
+            DoubleClick_Handler(_notify, EventArgs.Empty)
+        Next
         NotifyIcon1.Dispose() '释放空间，除此之外，dispose后后便无法访问notifyicon了
         End
     End Sub
@@ -753,8 +764,10 @@ Public Class frmMain
                 MessageBox.Show("请重新输入。", "热键冲突", MessageBoxButtons.OK, MessageBoxIcon.Information)
                 txtKey.Focus()
                 txtKey.Clear()
+            ElseIf RegisterHotKey(Me.Handle, W.Handle.ToInt32(), CtrKey, VKey) = 0 Then
+                ' A key that another program holds binds nothing, and the box is cleared.
+                txtKey.Clear()
             Else
-                RegisterHotKey(Me.Handle, W.Handle.ToInt32(), CtrKey, VKey)
                 Wnd_HotK.Add(W.Handle, VKey)
             End If
         End If
@@ -801,7 +814,8 @@ Public Class frmMain
             ' The handle is kept in Tag so DoubleClick_Handler can find the window from the sender
             ' alone.
             _notify.Tag = h
-            _notify.Text = W.Text
+            ' A tray tip holds at most 63 characters, so a longer title is cut there.
+            _notify.Text = Strings.Left(W.Text, 63)
             ' The entry is added before the icon is shown, so a hotkey press that follows already
             ' finds it.
             Wnd_Notify.Add(h, _notify)
@@ -842,6 +856,9 @@ Public Class frmMain
     End Sub
     '退出程序
     Private Sub itemQuit_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles itemQuit.Click
+        For Each _notify As NotifyIcon In Wnd_Notify.Values.ToList
+            DoubleClick_Handler(_notify, EventArgs.Empty)
+        Next
         NotifyIcon1.Dispose() '释放空间，除此之外，dispose后后便无法访问notifyicon了
         End
     End Sub

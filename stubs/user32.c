@@ -310,6 +310,7 @@ BOOL ShowWindow(HWND h, int cmd)
         set_wm_state(h, IconicState);
         XUnmapWindow(dpy, h);
         break;
+    case 9:                                         /* SW_RESTORE */
     case 10:                                        /* restore */
         if (IsIconic(h)) {
             set_wm_state(h, NormalState);

@@ -10,7 +10,7 @@ Public Class InspectTests
             Pick(m, Node(m.TreeView.Nodes, f.Text))
             Assert.Equal(f.Text, m.txtText.Text)
             Assert.Equal(h.ToString, m.lblHandle.Text)
-            Assert.Equal(Info(h, "\n\s+Class") & ChrW(0), m.lblClassName.Text)
+            Assert.Equal(Info(h, "\n\s+Class"), m.lblClassName.Text)
             Assert.Equal(Process.GetCurrentProcess().ProcessName, m.lblProcess.Text)
             Assert.Equal(SelfExe(), m.linkFile.Text)
             Assert.Equal(Info(h, "Absolute upper-left X"), m.txtAbsX.Text)
@@ -22,6 +22,38 @@ Public Class InspectTests
             Assert.True(m.panelBossk.Enabled AndAlso m.Panel1.Enabled)
         Finally
             m.Dispose() : f.Dispose()
+        End Try
+    End Sub
+
+    ''' <summary>Starts sh -c cmd, in which xclip makes a window, and gives that window a title and
+    ''' maps it. xclip forks once it has connected, so X keeps the pid of its first process.</summary>
+    Function Clip(ByVal cmd As String, ByVal title As String) As IntPtr
+        Dim top = Topmost()
+        Process.Start(New ProcessStartInfo("sh", "-c """ & cmd & """") With {.UseShellExecute = False})
+        Pump(Function() Topmost() <> top)
+        Run("xdotool", "set_window --name " & title & " " & Topmost().ToString)
+        Run("xdotool", "windowmap --sync " & Topmost().ToString)
+        Return Topmost()
+    End Function
+
+    <Fact>
+    Sub AProcessOrFileThatCannotBeReadLeavesOnlyThoseFieldsEmpty()
+        Dim f = TestForm("Read-" & Guid.NewGuid().ToString("N"))
+        ' The first xclip process has ended; the second is a zombie (sh became sleep, which does
+        ' not reap it), whose name can be read but not its executable.
+        Dim ended = Clip("xclip -i </dev/null >/dev/null", "Ended-" & f.Text)
+        Dim zombie = Clip("xclip -i -selection secondary </dev/null >/dev/null & exec sleep 60", "Zombie-" & f.Text)
+        Dim m = Main()
+        Try
+            For Each w In {ended, zombie}
+                Pick(m, Node(m.TreeView.Nodes, f.Text))
+                Pick(m, Node(m.TreeView.Nodes, w))
+                Assert.Equal({If(w = zombie, "xclip", ""), "", "1x1"}, {m.lblProcess.Text, m.linkFile.Text, m.txtWidth.Text & "x" & m.txtHeight.Text})
+            Next
+            Assert.Equal("", New Wnd(zombie).ExeFile)
+        Finally
+            m.Dispose() : f.Dispose()
+            Run("xdotool", "windowkill " & ended.ToString) : Run("xdotool", "windowkill " & zombie.ToString)
         End Try
     End Sub
 
@@ -84,7 +116,7 @@ Public Class InspectTests
         Dim f = TestForm("Read-" & Guid.NewGuid().ToString("N"))
         Try
             Dim w As New Wnd(Outer(f))
-            Assert.Equal(SelfExe() & ChrW(0), w.ModuleFileName)
+            Assert.Equal(SelfExe(), w.ModuleFileName)
             Assert.True(w.HasChild)
             Assert.False(New Wnd(f.Controls(0).Handle).HasChild)
             Assert.Equal(XId("-root", "Window id: "), Wnd.GetDesk().Handle)

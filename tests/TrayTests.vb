@@ -3,7 +3,8 @@ Imports System.Reflection
 Public Class TrayTests
     Implements IDisposable
 
-    ReadOnly f As Form = TestForm("Boss-" & Guid.NewGuid().ToString("N"))
+    ' A title longer than the 63 characters that a tray tip holds.
+    ReadOnly f As Form = TestForm("Boss-" & Guid.NewGuid().ToString("N") & Guid.NewGuid().ToString("N"))
     ReadOnly h As IntPtr = Outer(f)
     ReadOnly m As frmMain
 
@@ -92,12 +93,19 @@ Public Class ExitTests
     <Fact>
     Sub ExitFromTheContextMenuEndsTheProgram()
         Dim exe = IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "WndMgr.exe")
+        Dim f = TestForm("0Exit-" & Guid.NewGuid().ToString("N")), h = Outer(f)
         Dim p = Process.Start(New ProcessStartInfo("mono", """" & exe & """") With {.UseShellExecute = False})
         Try
             Dim w = IntPtr.Zero
             Assert.True(Pump(Function()
                                  w = XId("-root -children", "(?=\w+ ""WndMgr-)")
                                  Return w <> IntPtr.Zero
+                             End Function, 30000))
+            ' Once the tree is filled, the first node is this test's window: pick it and type X
+            ' in 老板键 (BackSpace first, so that X changes the box), until Ctrl+X hides it.
+            Assert.True(Pump(Function()
+                                 Run("xdotool", "mousemove --window " & w.ToString & " 40 9 click 1 mousemove --window " & w.ToString & " 660 545 click 1 key BackSpace x ctrl+x")
+                                 Return Pump(Function() Info(h, "Map State") = "IsUnMapped", 1000)
                              End Function, 30000))
             ' The context menu opens once the program handles input: right-click until it does.
             Assert.True(Pump(Function()
@@ -108,7 +116,9 @@ Public Class ExitTests
             Run("xdotool", "mousemove --window " & Topmost().ToString & " 30 35 click 1") ' 退出, the second item
             ' Its exit code is not asked: Mono's finalizers may throw while End ends the process.
             Assert.True(p.WaitForExit(10000))
+            Assert.Equal("IsViewable", Info(h, "Map State"))
         Finally
+            f.Dispose()
             If Not p.HasExited Then p.Kill()
         End Try
     End Sub
