@@ -31,9 +31,10 @@ Public Class InspectTests
         Dim top = Topmost()
         Process.Start(New ProcessStartInfo("sh", "-c """ & cmd & """") With {.UseShellExecute = False})
         Pump(Function() Topmost() <> top)
-        Run("xdotool", "set_window --name " & title & " " & Topmost().ToString)
-        Run("xdotool", "windowmap --sync " & Topmost().ToString)
-        Return Topmost()
+        Dim h = Topmost()
+        Run("xdotool", "set_window --name " & title & " " & h.ToString)
+        Run("xdotool", "windowmap --sync " & h.ToString)
+        Return h
     End Function
 
     <Fact>
