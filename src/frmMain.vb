@@ -183,7 +183,7 @@ Public Class frmMain
     End Sub
 
     '加载、选项改变、刷新时重新填充
-    Private Sub FT(sender As Object, e As EventArgs) Handles Me.Shown, cheBlank.CheckedChanged, cheVisible.CheckedChanged, conmRefresh.Click
+    Private Sub ReloadTree(sender As Object, e As EventArgs) Handles Me.Shown, cheBlank.CheckedChanged, cheVisible.CheckedChanged, conmRefresh.Click
         ClearProperty()
         FillTree()
     End Sub
