@@ -452,7 +452,6 @@ Public Class frmMain
 
     '不透明度frac
     Private Sub txtOpacity_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtOpacity.KeyPress, txtStat.KeyPress
-        Dim txtB As TextBox = CType(sender, TextBox)
         If Char.IsDigit(e.KeyChar) OrElse e.KeyChar = ControlChars.Back Then
             '仅仅判断是数字与退格
         Else
