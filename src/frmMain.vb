@@ -756,7 +756,7 @@ Public Class frmMain
 
             ' txtKey only ever receives a Keys name from txtKey_KeyDown, so Enum.Parse turns it
             ' back into a virtual-key code. For example "F" becomes Keys.F, which is 70.
-            Dim VKey As UInt32 = Convert.ToUInt32(CInt(CType(System.Enum.Parse(GetType(Keys), txtKey.Text), Keys)))
+            Dim VKey As UInt32 = Convert.ToUInt32(System.Enum.Parse(GetType(Keys), txtKey.Text))
             ' A key already bound to another window is rejected. Clearing the box re-enters this
             ' handler with empty text, which does nothing.
             If Wnd_HotK.ContainsValue(VKey) Then
