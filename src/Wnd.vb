@@ -539,7 +539,7 @@ Public Class Wnd
             ' The value is the transparency percent, not opacity: alpha 255 gives 0 and alpha 0
             ' gives 100. This only works if layered attributes with an alpha were set; otherwise
             ' the call fails and this throws.
-            Return Convert.ToInt32((255 - Convert.ToInt32(alpha)) / 255 * 100)
+            Return Convert.ToInt32((255 - alpha) / 255 * 100)
         End Get
         Set(ByVal per As Integer)
             Dim exstyle As Integer = GetWindowLong(Handle, -20)
